@@ -104,11 +104,11 @@ Namespace HelloWorld_XamlTypeInfo
         End Function
 
         Public Overrides Sub AddToMap(instance As Object, key As Object, item As Object)
-            DictionaryAdd(instance, key, item)
+            DictionaryAdd.Invoke(instance, key, item)
         End Sub
 
         Public Overrides Sub AddToVector(instance As Object, item As Object)
-            CollectionAdd(instance, item)
+            CollectionAdd.Invoke(instance, item)
         End Sub
 
         Public Overrides Sub RunInitializer()
@@ -323,7 +323,7 @@ Namespace HelloWorld_XamlTypeInfo
 
         Public Sub SetValue(instance As Object, value As Object) Implements Windows.UI.Xaml.Markup.IXamlMember.SetValue
           If Setter IsNot Nothing Then
-              Setter(instance, value)
+              Setter.Invoke(instance, value)
           Else
               Throw New InvalidOperationException("SetValue")
           End If
